@@ -168,7 +168,7 @@ Public Class RegJin
         Dim rPayload As New PrebookingResponseType
         If request.Prebooking Is Nothing Then
             rPayload.Item = "Error: Prebooking Request is null"
-            response.Prebooking = rPayload
+            response.PrebookingResponse1 = rPayload
             Return response
         End If
         Try
@@ -176,7 +176,7 @@ Public Class RegJin
         Catch ex As Exception
             rPayload.Item = "Error: " & ex.ToString
         Finally
-            response.Prebooking = rPayload
+            response.PrebookingResponse1 = rPayload
         End Try
         Return response
     End Function

@@ -68,6 +68,29 @@ Public Class MugshotQueryResponsePayloadType
 End Class
 
 ''' <summary>
+''' Payload of a housing query reply: HqResponse carries the housing found, "No Result" or the
+''' error text.
+''' </summary>
+<System.SerializableAttribute(), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://records.example/jms/1.0")> _
+Public Class HousingQueryResultPayloadType
+    Inherits Object
+
+    Private hqResponseField As String
+
+    <System.Xml.Serialization.XmlElementAttribute(Order:=0)> _
+    Public Property HqResponse() As String
+        Get
+            Return Me.hqResponseField
+        End Get
+        Set(value As String)
+            Me.hqResponseField = value
+        End Set
+    End Property
+End Class
+
+''' <summary>
 ''' With IsWrapped False, the Prebooking element sits directly in the SOAP body with no wrapper
 ''' element named after the contract.
 ''' </summary>
@@ -114,6 +137,47 @@ Public Class PrebookingResponse
     End Sub
 End Class
 
+<System.Diagnostics.DebuggerStepThroughAttribute(), _
+ MessageContractAttribute(IsWrapped:=False)> _
+Public Class HousingQueryRequest
+
+    <MessageBodyMemberAttribute([Namespace]:="http://records.example/jms/1.0", Order:=0)> _
+    Public HousingQuery As HousingQueryType
+End Class
+
+<System.Diagnostics.DebuggerStepThroughAttribute(), _
+ MessageContractAttribute(IsWrapped:=False)> _
+Public Class HousingQueryResponse
+
+    <MessageBodyMemberAttribute(Name:="HousingQueryResponse", [Namespace]:="http://records.example/jms/1.0", Order:=0)> _
+    Public HousingQueryResponse1 As HousingQueryResponseType
+End Class
+
+<System.Diagnostics.DebuggerStepThroughAttribute(), _
+ MessageContractAttribute(IsWrapped:=False)> _
+Public Class MugshotQueryRequest
+
+    <MessageBodyMemberAttribute([Namespace]:="http://records.example/jms/1.0", Order:=0)> _
+    Public MugshotQuery As MugshotQueryType
+End Class
+
+<System.Diagnostics.DebuggerStepThroughAttribute(), _
+ MessageContractAttribute(IsWrapped:=False)> _
+Public Class MugshotQueryResponse
+
+    <MessageBodyMemberAttribute(Name:="MugshotQueryResponse", [Namespace]:="http://records.example/jms/1.0", Order:=0)> _
+    Public MugshotQueryResponse1 As MugshotQueryResponseType
+
+    ''' <summary>
+    ''' MugshotQuery writes its payload straight into MugshotQueryResponse1, so a new response
+    ''' starts with one.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        Me.MugshotQueryResponse1 = New MugshotQueryResponseType
+    End Sub
+End Class
+
 ''' <summary>
 ''' XmlRoot names the element Prebooking in the service namespace when XmlSerializer writes this
 ''' type on its own. DataContract has no Namespace, so DataContractSerializer uses the default
@@ -144,6 +208,56 @@ Public Class PrebookingType
         End Get
         Set(value As PrebookingPayloadType)
             Me._prebookingPayloadField = value
+        End Set
+    End Property
+End Class
+
+''' <summary>
+''' Asks for the housing of the person PersonId names.
+''' </summary>
+<System.SerializableAttribute(), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.Xml.Serialization.XmlTypeAttribute(), _
+ System.Xml.Serialization.XmlRootAttribute("HousingQuery", [Namespace]:="http://records.example/jms/1.0"), _
+ System.Runtime.Serialization.DataContractAttribute()> _
+Public Class HousingQueryType
+    Inherits BaseMetadataMessageType
+
+    Private _personIdField As String
+
+    <System.Xml.Serialization.XmlElementAttribute(Order:=0), _
+     System.Runtime.Serialization.DataMemberAttribute()> _
+    Public Property PersonId() As String
+        Get
+            Return Me._personIdField
+        End Get
+        Set(value As String)
+            Me._personIdField = value
+        End Set
+    End Property
+End Class
+
+''' <summary>
+''' Asks for the mugshot of the person PersonId names.
+''' </summary>
+<System.SerializableAttribute(), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.Xml.Serialization.XmlTypeAttribute(), _
+ System.Xml.Serialization.XmlRootAttribute("MugshotQuery", [Namespace]:="http://records.example/jms/1.0"), _
+ System.Runtime.Serialization.DataContractAttribute()> _
+Public Class MugshotQueryType
+    Inherits BaseMetadataMessageType
+
+    Private _personIdField As String
+
+    <System.Xml.Serialization.XmlElementAttribute(Order:=0), _
+     System.Runtime.Serialization.DataMemberAttribute()> _
+    Public Property PersonId() As String
+        Get
+            Return Me._personIdField
+        End Get
+        Set(value As String)
+            Me._personIdField = value
         End Set
     End Property
 End Class
@@ -202,6 +316,56 @@ Public Class PrebookingResponseType
         MyBase.New()
     End Sub
 
+End Class
+
+<System.SerializableAttribute(), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.Xml.Serialization.XmlTypeAttribute(), _
+ System.Runtime.Serialization.DataContractAttribute()> _
+Public Class HousingQueryResponseType
+    Inherits BaseMessageType
+
+    Private _housingQueryResultPayloadField As HousingQueryResultPayloadType
+
+    <System.Xml.Serialization.XmlElementAttribute(Order:=0), _
+     System.Runtime.Serialization.DataMemberAttribute()> _
+    Public Property HousingQueryResultPayload() As HousingQueryResultPayloadType
+        Get
+            Return Me._housingQueryResultPayloadField
+        End Get
+        Set(value As HousingQueryResultPayloadType)
+            Me._housingQueryResultPayloadField = value
+        End Set
+    End Property
+End Class
+
+<System.SerializableAttribute(), _
+ System.Diagnostics.DebuggerStepThroughAttribute(), _
+ System.Xml.Serialization.XmlTypeAttribute(), _
+ System.Runtime.Serialization.DataContractAttribute()> _
+Public Class MugshotQueryResponseType
+    Inherits BaseMessageType
+
+    Private _mugshotQueryResponsePayloadField As MugshotQueryResponsePayloadType
+
+    <System.Xml.Serialization.XmlElementAttribute(Order:=0), _
+     System.Runtime.Serialization.DataMemberAttribute()> _
+    Public Property MugshotQueryResponsePayload() As MugshotQueryResponsePayloadType
+        Get
+            Return Me._mugshotQueryResponsePayloadField
+        End Get
+        Set(value As MugshotQueryResponsePayloadType)
+            Me._mugshotQueryResponsePayloadField = value
+        End Set
+    End Property
+End Class
+
+''' <summary>
+''' Names the booking whose confirmation is sent out: the person and the incarceration.
+''' </summary>
+Public Class BookingConfirmationInput
+    Public Property PersonId As String
+    Public Property IncarcerationId As String
 End Class
 
 ''' <summary>
