@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Starts the RegJin service on http://localhost:8733/RegJin with the database side started by
+# database.sh; Ctrl+C stops all of it.
+set -euo pipefail
+source "$(dirname "$0")/database.sh"
+trap stop_database EXIT
+dotnet run --project "$root/001_WelsaNex/host"
