@@ -1,10 +1,16 @@
 # Sourced by test.sh and start.sh: starts what RegJin's database calls need on this machine,
 # PostgreSQL with the schema and sample records of 001_WelsaNex/db and the SQL Server stand-in
 # (stubs/SqlServerStandIn) in front of it, on the port that 001_WelsaNex/src/Web.config names.
-# stop_database stops what this started.
+# What it started is stopped when the script that sourced it exits.
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 read -r pg_version pg_cluster pg_port pg_status _ < <(pg_lsclusters -h | head -n 1)
 started_postgres=
+standin_pid=
+stop_database() {
+    if [ -n "$standin_pid" ]; then kill "$standin_pid" 2>/dev/null || true; fi
+    if [ -n "$started_postgres" ]; then pg_ctlcluster "$pg_version" "$pg_cluster" stop; fi
+}
+trap stop_database EXIT
 if [ "$pg_status" != online ]; then
     pg_ctlcluster "$pg_version" "$pg_cluster" start
     started_postgres=1
@@ -25,8 +31,3 @@ for _ in $(seq 100); do
     (exec 3<>/dev/tcp/127.0.0.1/14330) 2>/dev/null && break
     sleep 0.2
 done
-
-stop_database() {
-    kill "$standin_pid" 2>/dev/null
-    if [ -n "$started_postgres" ]; then pg_ctlcluster "$pg_version" "$pg_cluster" stop; fi
-}

@@ -3,5 +3,4 @@
 # database.sh; Ctrl+C stops all of it.
 set -euo pipefail
 source "$(dirname "$0")/database.sh"
-trap stop_database EXIT
 dotnet run --project "$root/001_WelsaNex/host"

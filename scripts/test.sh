@@ -3,6 +3,5 @@
 # stopped again at the end.
 set -euo pipefail
 source "$(dirname "$0")/database.sh"
-trap stop_database EXIT
 dotnet test "$root/001_WelsaNex/tests"
 dotnet test "$root/002_ZenlaLio/tests"
