@@ -129,16 +129,13 @@ End Class
  System.Runtime.Serialization.DataContractAttribute()>  _
 Public Class IdentificationType
     
-    ''' <summary>
-    ''' IdentificationID has no DataMember, so data-contract serialization leaves it out, while
-    ''' XmlSerializer still writes it.
-    ''' </summary>
     Private _identificationIdField As String
     
     Private _identificationCategoryDescriptionTextField As String
     
     '''<remarks/>
-    <System.Xml.Serialization.XmlElementAttribute(Order:=0)>  _
+    <System.Xml.Serialization.XmlElementAttribute(Order:=0),  _
+     System.Runtime.Serialization.DataMemberAttribute()>  _
     Public Property IdentificationID() As String
         Get
             Return Me._identificationIdField

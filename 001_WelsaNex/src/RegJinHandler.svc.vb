@@ -197,11 +197,13 @@ Public Class RegJin
         cmd.Parameters.Add("@Parm1", SqlDbType.VarChar).Value = r
         Try
             connection.Open()
-            Dim myObject As String = cmd.ExecuteScalar()
+            Dim result As Object = cmd.ExecuteScalar()
+            ' A database NULL is read as Nothing, since it cannot be converted to String.
+            Dim myObject As String = If(IsDBNull(result), Nothing, result)
             Log(myObject, "Prebook Query", "Response")
-            ' In VB, Nothing = "" is True, so no rows or an empty string both land on "Update
-            ' Failed".
-            If Not IsDBNull(myObject) AndAlso Not myObject = "" Then
+            ' In VB, Nothing = "" is True, so no rows, a database NULL or an empty string all land
+            ' on "Update Failed".
+            If Not myObject = "" Then
                 response.Item = "Success...  Prebook ID: " & myObject
                 Return True
             Else
@@ -277,9 +279,9 @@ Public Class RegJin
             ' ContentLength must equal the byte count and be set before GetRequestStream opens the
             ' body.
             req.ContentLength = sendData.Length
-            Dim sends As Stream = req.GetRequestStream()
-            sends.Write(sendData, 0, sendData.Length)
-            sends.Close()
+            Using sends As Stream = req.GetRequestStream()
+                sends.Write(sendData, 0, sendData.Length)
+            End Using
             ' HttpWebRequest throws WebException for error statuses, so those reach the Catch; the
             ' Else sees only non-error codes other than 200.
             Dim res As HttpWebResponse = req.GetResponse
@@ -324,6 +326,8 @@ Public Class RegJin
         Return output.Replace("utf-16", "utf-8").Replace("UTF-16", "UTF-8")
     End Function
 
+    Private Shared ReadOnly logLock As New Object
+
     ''' <summary>
     ''' Each call appends one entry: a timestamp/direction/source header, the message, then a
     ''' separator line.
@@ -337,17 +341,21 @@ Public Class RegJin
             Dim lines As String() = New String(2) {dt, msg, "----------------------------"}
 
             Dim path As String = "C:\RegJinLog.txt"
-            If Not File.Exists(path) Then
-                ' Dispose releases the handle File.Create opens, so the StreamWriter below can
-                ' open the same file.
-                File.Create(path).Dispose()
-            End If
+            ' Concurrent calls take turns: an open StreamWriter shares the file with no other
+            ' writer.
+            SyncLock logLock
+                If Not File.Exists(path) Then
+                    ' Dispose releases the handle File.Create opens, so the StreamWriter below can
+                    ' open the same file.
+                    File.Create(path).Dispose()
+                End If
 
-            Using sw As StreamWriter = New StreamWriter(path, True)
-                For Each line As String In lines
-                    sw.WriteLine(line)
-                Next
-            End Using
+                Using sw As StreamWriter = New StreamWriter(path, True)
+                    For Each line As String In lines
+                        sw.WriteLine(line)
+                    Next
+                End Using
+            End SyncLock
         End If
     End Sub
 End Class

@@ -56,6 +56,12 @@ Public Class RegJinTests
         Assert.Equal(arrest.CaseNumber & "|A-77|Dana|Reyes", Psql("SELECT concat_ws('|', case_number, arrest_number, first_name, last_name) FROM prebookings WHERE prebook_id = " & CInt(id)))
 
         Assert.Equal("Update Failed", New RegJin().Prebooking(New PrebookingRequest(New PrebookingType)).PrebookingResponse1.Item)
+
+        Dim serializer As New System.Runtime.Serialization.DataContractSerializer(GetType(IdentificationType))
+        Dim stream As New MemoryStream
+        serializer.WriteObject(stream, New IdentificationType With {.IdentificationID = "DL-4471", .IdentificationCategoryDescriptionText = "Driver License"})
+        stream.Position = 0
+        Assert.Equal("DL-4471", DirectCast(serializer.ReadObject(stream), IdentificationType).IdentificationID)
     End Sub
 
     <Fact>
@@ -81,6 +87,10 @@ Public Class RegJinTests
         Dim message As String = "entry " & Guid.NewGuid.ToString
         RegJin.Log(message, "Tests", "Internal")
         Assert.Contains("/Internal/Tests:" & Environment.NewLine & message & Environment.NewLine & "----", File.ReadAllText("C:\RegJinLog.txt"))
+        Dim messages = Enumerable.Range(0, 500).Select(Function(i) message & " " & i).ToArray()
+        Parallel.ForEach(messages, Sub(m) RegJin.Log(m, "Tests", "Internal"))
+        Dim log As String = File.ReadAllText("C:\RegJinLog.txt")
+        Assert.All(messages, Sub(m) Assert.Contains(m & Environment.NewLine & "----", log))
     End Sub
 
     <Fact>
