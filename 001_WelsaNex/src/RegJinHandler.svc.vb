@@ -54,29 +54,29 @@ Public Class RegJin
     ''' any failure the caller's object is kept and the function returns False.
     ''' </summary>
     Private Function ExecuteHousingQuery(request As HousingQueryRequest, ByRef response As HousingQueryResponse) As Boolean
-        Dim cn As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
-        Dim connection As New SqlConnection(cn)
+        Dim connectionString As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
+        Dim connection As New SqlConnection(connectionString)
         Dim cmd As New SqlCommand("sp_RegJIN_HousingQuery", connection)
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Connection = connection
-        Dim r As String = SerializeRequest(Of HousingQueryType)(request.HousingQuery)
-        Log(r, "Housing Query", "Request")
+        Dim requestXml As String = SerializeRequest(Of HousingQueryType)(request.HousingQuery)
+        Log(requestXml, "Housing Query", "Request")
         ' The whole query goes to the procedure as one serialized XML value in @Parm.
-        cmd.Parameters.Add("@Parm", SqlDbType.VarChar).Value = r
+        cmd.Parameters.Add("@Parm", SqlDbType.VarChar).Value = requestXml
         Try
             connection.Open()
             ' ExecuteScalar yields only the first column of the first row, so the procedure must
             ' return the complete response XML there. With no rows it is Nothing, the write below
             ' throws, and the result is False.
-            Dim myObject = cmd.ExecuteScalar()
-            Log(myObject, "Housing Query", "Response")
+            Dim responseXml = cmd.ExecuteScalar()
+            Log(responseXml, "Housing Query", "Response")
             Dim xResp As New HousingQueryResponse
             ' Build memory stream and store the returned data into it
             Dim ms As New BufferedStream(New MemoryStream())
             ' ASCII gives one byte per character, so the string length can serve as the byte
             ' count; a multi-byte encoding would need the array's own length. Non-ASCII characters
             ' become '?'.
-            ms.Write(System.Text.Encoding.ASCII.GetBytes(myObject), 0, myObject.Length)
+            ms.Write(System.Text.Encoding.ASCII.GetBytes(responseXml), 0, responseXml.Length)
             ' Rewind after writing, or the reader starts at the end and finds no document.
             ms.Seek(0, SeekOrigin.Begin)
             ' The target is the whole HousingQueryResponse, so the returned XML root must match
@@ -128,22 +128,22 @@ Public Class RegJin
     ''' root-element rules apply.
     ''' </summary>
     Private Function ExecuteMugshotQuery(request As MugshotQueryRequest, ByRef response As MugshotQueryResponse) As Boolean
-        Dim cn As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
-        Dim connection As New SqlConnection(cn)
+        Dim connectionString As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
+        Dim connection As New SqlConnection(connectionString)
         Dim cmd As New SqlCommand("sp_RegJIN_MugshotQuery", connection)
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Connection = connection
-        Dim r As String = SerializeRequest(Of MugshotQueryType)(request.MugshotQuery)
-        Log(r, "Mugshot Query", "Request")
-        cmd.Parameters.Add("@Parm", SqlDbType.VarChar).Value = r
+        Dim requestXml As String = SerializeRequest(Of MugshotQueryType)(request.MugshotQuery)
+        Log(requestXml, "Mugshot Query", "Request")
+        cmd.Parameters.Add("@Parm", SqlDbType.VarChar).Value = requestXml
         Try
             connection.Open()
-            Dim myObject = cmd.ExecuteScalar()
-            Log(myObject, "Mugshot Query", "Response")
+            Dim responseXml = cmd.ExecuteScalar()
+            Log(responseXml, "Mugshot Query", "Response")
             Dim xResp As New MugshotQueryResponse
             ' Build memory stream and store the returned data into it
             Dim ms As New BufferedStream(New MemoryStream())
-            ms.Write(System.Text.Encoding.ASCII.GetBytes(myObject), 0, myObject.Length)
+            ms.Write(System.Text.Encoding.ASCII.GetBytes(responseXml), 0, responseXml.Length)
             ms.Seek(0, SeekOrigin.Begin)
             Dim readerSerializer As New XmlSerializer(xResp.GetType)
             Using reader As XmlReader = XmlReader.Create(ms)
@@ -186,25 +186,25 @@ Public Class RegJin
     ''' throws.
     ''' </summary>
     Private Function ExecutePrebook(request As PrebookingRequest, ByRef response As PrebookingResponseType) As Boolean
-        Dim cn As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
-        Dim connection As New SqlConnection(cn)
+        Dim connectionString As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
+        Dim connection As New SqlConnection(connectionString)
         Dim cmd As New SqlCommand("sp_RegJIN_InsertPrebook", connection)
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Connection = connection
-        Dim r As String = SerializeRequest(Of PrebookingType)(request.Prebooking)
-        Log(r, "Prebook Query", "Request")
+        Dim requestXml As String = SerializeRequest(Of PrebookingType)(request.Prebooking)
+        Log(requestXml, "Prebook Query", "Request")
         ' Unlike the query procedures, this one takes its XML in @Parm1.
-        cmd.Parameters.Add("@Parm1", SqlDbType.VarChar).Value = r
+        cmd.Parameters.Add("@Parm1", SqlDbType.VarChar).Value = requestXml
         Try
             connection.Open()
             Dim result As Object = cmd.ExecuteScalar()
             ' A database NULL is read as Nothing, since it cannot be converted to String.
-            Dim myObject As String = If(IsDBNull(result), Nothing, result)
-            Log(myObject, "Prebook Query", "Response")
+            Dim prebookId As String = If(IsDBNull(result), Nothing, result)
+            Log(prebookId, "Prebook Query", "Response")
             ' In VB, Nothing = "" is True, so no rows, a database NULL or an empty string all land
             ' on "Update Failed".
-            If Not myObject = "" Then
-                response.Item = "Success...  Prebook ID: " & myObject
+            If Not prebookId = "" Then
+                response.Item = "Success...  Prebook ID: " & prebookId
                 Return True
             Else
                 response.Item = "Update Failed"
@@ -226,8 +226,8 @@ Public Class RegJin
     ''' into a SOAP body, so the procedure must return that body as XML text.
     ''' </summary>
     Private Shared Function ExecuteBookingConfirmation(request As BookingConfirmationInput, ByRef response As String) As Boolean
-        Dim cn As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
-        Dim connection As New SqlConnection(cn)
+        Dim connectionString As String = ConfigurationManager.ConnectionStrings("ConnStr").ConnectionString
+        Dim connection As New SqlConnection(connectionString)
         Dim cmd As New SqlCommand("sp_RegJIN_BookingConfirmation", connection)
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Connection = connection
@@ -236,9 +236,9 @@ Public Class RegJin
         Log("PersonId: " & request.PersonId & "//" & "IncarcerationId: " & request.IncarcerationId, "Booking Confirmation", "Internal")
         Try
             connection.Open()
-            Dim myObject = cmd.ExecuteScalar()
-            response = myObject
-            Log("Response from DB : " & myObject, "Booking Confirmation", "Internal")
+            Dim responseXml = cmd.ExecuteScalar()
+            response = responseXml
+            Log("Response from DB : " & responseXml, "Booking Confirmation", "Internal")
             Return True
         Catch ex As Exception
             Log("Error: " & ex.ToString, "Booking Confirmation", "Internal")
@@ -253,28 +253,28 @@ Public Class RegJin
     ''' Returns True only when the database step succeeds and the endpoint answers 200 OK; any other
     ''' outcome returns False.
     ''' </summary>
-    Friend Shared Function SendBookingConfirmation(bcrt As BookingConfirmationInput) As Boolean
+    Friend Shared Function SendBookingConfirmation(booking As BookingConfirmationInput) As Boolean
         Dim response As String
         Try
             response = String.Empty
-            If ExecuteBookingConfirmation(bcrt, response) = False Then
+            If ExecuteBookingConfirmation(booking, response) = False Then
                 Return False
             End If
-            ' fire off the http mesage
-            Dim x As New StringBuilder()
-            x.Append("<soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:ns2=""http://regjin.calrevik.gov/jms/1.0"" xmlns:ns1=""http://www.syvatia.com/esb/common/1.0""><soapenv:Header/><soapenv:Body>")
+            ' fire off the http message
+            Dim envelope As New StringBuilder()
+            envelope.Append("<soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:ns2=""http://regjin.calrevik.gov/jms/1.0"" xmlns:ns1=""http://www.syvatia.com/esb/common/1.0""><soapenv:Header/><soapenv:Body>")
             ' Inserted without escaping; the fragment may use the ns1 and ns2 prefixes declared on
             ' the envelope.
-            x.Append(response)
-            x.Append("</soapenv:Body></soapenv:Envelope>")
+            envelope.Append(response)
+            envelope.Append("</soapenv:Body></soapenv:Envelope>")
             ' A missing RegJinAddress setting throws here; the exception is logged and False is
             ' returned.
             Dim req As HttpWebRequest = WebRequest.Create(ConfigurationManager.AppSettings("RegJinAddress").ToString)
             req.Method = "POST"
-            Log("Outgoing Message: " & x.ToString, "Booking Confirmation", "Outbound")
+            Log("Outgoing Message: " & envelope.ToString, "Booking Confirmation", "Outbound")
             ' ASCII is a subset of UTF-8, so the charset header holds; any non-ASCII character is
             ' sent as '?'.
-            Dim sendData As Byte() = System.Text.Encoding.ASCII.GetBytes(x.ToString)
+            Dim sendData As Byte() = System.Text.Encoding.ASCII.GetBytes(envelope.ToString)
             req.ContentType = "text/xml; charset=utf-8"
             ' ContentLength must equal the byte count and be set before GetRequestStream opens the
             ' body.
@@ -313,12 +313,12 @@ Public Class RegJin
         ElseIf request.ToString.Contains("MugshotQuery") Then
 
         End If
-        Dim x As New XmlSerializer(request.GetType)
+        Dim serializer As New XmlSerializer(request.GetType)
         Dim output As String
         Using writer As New StringWriter
             ' StringWriter reports UTF-16, so the XML declaration names utf-16 even though the
             ' text goes into a varchar parameter.
-            x.Serialize(writer, request, namespaces)
+            serializer.Serialize(writer, request, namespaces)
             output = writer.ToString
         End Using
         ' Rewrites the declared encoding so that it matches the single-byte varchar that carries
