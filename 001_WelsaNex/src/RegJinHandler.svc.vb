@@ -70,7 +70,6 @@ Public Class RegJin
             ' throws, and the result is False.
             Dim responseXml = cmd.ExecuteScalar()
             Log(responseXml, "Housing Query", "Response")
-            Dim xResp As New HousingQueryResponse
             ' Build memory stream and store the returned data into it
             Dim ms As New BufferedStream(New MemoryStream())
             ' ASCII gives one byte per character, so the string length can serve as the byte
@@ -81,11 +80,10 @@ Public Class RegJin
             ms.Seek(0, SeekOrigin.Begin)
             ' The target is the whole HousingQueryResponse, so the returned XML root must match
             ' that type's root element and namespace.
-            Dim readerSerializer As New XmlSerializer(xResp.GetType)
+            Dim readerSerializer As New XmlSerializer(GetType(HousingQueryResponse))
             Using reader As XmlReader = XmlReader.Create(ms)
-                xResp = readerSerializer.Deserialize(reader)
+                response = readerSerializer.Deserialize(reader)
             End Using
-            response = xResp
             Return True
         Catch ex As Exception
             Return False
@@ -110,13 +108,11 @@ Public Class RegJin
         Try
             If ExecuteMugshotQuery(request, response) = False Then
                 responsePayload.MugDate = "No Result"
-                response.MugshotQueryResponse1.MugshotQueryResponsePayload = New MugshotQueryResponsePayloadType
                 response.MugshotQueryResponse1.MugshotQueryResponsePayload = responsePayload
                 Return response
             End If
         Catch ex As Exception
             responsePayload.MugDate = "Error: " & ex.ToString
-            response.MugshotQueryResponse1.MugshotQueryResponsePayload = New MugshotQueryResponsePayloadType
             response.MugshotQueryResponse1.MugshotQueryResponsePayload = responsePayload
             Return response
         End Try
@@ -140,16 +136,14 @@ Public Class RegJin
             connection.Open()
             Dim responseXml = cmd.ExecuteScalar()
             Log(responseXml, "Mugshot Query", "Response")
-            Dim xResp As New MugshotQueryResponse
             ' Build memory stream and store the returned data into it
             Dim ms As New BufferedStream(New MemoryStream())
             ms.Write(System.Text.Encoding.ASCII.GetBytes(responseXml), 0, responseXml.Length)
             ms.Seek(0, SeekOrigin.Begin)
-            Dim readerSerializer As New XmlSerializer(xResp.GetType)
+            Dim readerSerializer As New XmlSerializer(GetType(MugshotQueryResponse))
             Using reader As XmlReader = XmlReader.Create(ms)
-                xResp = readerSerializer.Deserialize(reader)
+                response = readerSerializer.Deserialize(reader)
             End Using
-            response = xResp
             Return True
         Catch ex As Exception
             Return False
@@ -236,9 +230,8 @@ Public Class RegJin
         Log("PersonId: " & request.PersonId & "//" & "IncarcerationId: " & request.IncarcerationId, "Booking Confirmation", "Internal")
         Try
             connection.Open()
-            Dim responseXml = cmd.ExecuteScalar()
-            response = responseXml
-            Log("Response from DB : " & responseXml, "Booking Confirmation", "Internal")
+            response = cmd.ExecuteScalar()
+            Log("Response from DB : " & response, "Booking Confirmation", "Internal")
             Return True
         Catch ex As Exception
             Log("Error: " & ex.ToString, "Booking Confirmation", "Internal")
@@ -303,7 +296,7 @@ Public Class RegJin
     ''' The prefix set is chosen from request.ToString, which for a type without its own override is
     ''' the full type name. Prebooking is tested first; MugshotQuery adds no prefixes.
     ''' </summary>
-    Private Shared Function SerializeRequest(Of T)(ByVal request As T) As Object
+    Private Shared Function SerializeRequest(Of T)(ByVal request As T) As String
         Dim namespaces As New XmlSerializerNamespaces()
         If request.ToString.Contains("Prebooking") Then
             namespaces.Add("cmn", "http://www.syvatia.com/esb/common/1.0")
