@@ -5,7 +5,7 @@ Imports System.ServiceModel
 
 ''' <summary>
 ''' Calls RegJin as the service host does, against the schema and sample records in db/ behind the
-''' SQL Server stand-in; run-tests.sh starts both.
+''' SQL Server stand-in; scripts/test.sh starts both.
 ''' </summary>
 Public Class RegJinTests
 
