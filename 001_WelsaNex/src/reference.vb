@@ -196,7 +196,7 @@ Public Class PrebookingType
     ''' <summary>
     ''' XmlSerializer needs a public parameterless constructor to create the object on read.
     ''' </summary>
-    public Sub New()
+    Public Sub New()
     End Sub
 
 
@@ -277,7 +277,7 @@ Public Class BaseAcknowledgementType
 
     Private _itemField As Object
 
-    public Sub New()
+    Public Sub New()
     End Sub
 
 
@@ -380,7 +380,7 @@ Public Class PrebookingPayloadType
 
     Private _arrestDetailsField As ArrestDetailsType
 
-    public Sub New()
+    Public Sub New()
     End Sub
 
     <System.Xml.Serialization.XmlElementAttribute(Order:=0), _
